@@ -1,0 +1,3 @@
+Public Class frmMaster
+
+End Class
