@@ -190,11 +190,11 @@ Module modTestGraph
         frmMaster.TxtMouseMoveRDiff.Text = ""
 
         Try
-            Using srSettingsFile As System.IO.StreamReader = System.IO.File.OpenText(strLogPathT0toT3)
+            Using srLogFile As System.IO.StreamReader = System.IO.File.OpenText(strLogPathT0toT3)
                 Dim s As String
                 frmMaster.TxtT0toT5Log.Text = ""
-                Do While srSettingsFile.Peek() >= 0
-                    s = srSettingsFile.ReadLine()
+                Do While srLogFile.Peek() >= 0
+                    s = srLogFile.ReadLine()
                     ' Split replaces the array declared above. A line with fewer than three fields
                     ' fails on the index.
                     strT0toT3 = s.Split(";"c)
