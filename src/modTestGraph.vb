@@ -191,13 +191,13 @@ Module modTestGraph
 
         Try
             Using srLogFile As System.IO.StreamReader = System.IO.File.OpenText(strLogPathT0toT3)
-                Dim s As String
+                Dim strLine As String
                 frmMaster.TxtT0toT5Log.Text = ""
                 Do While srLogFile.Peek() >= 0
-                    s = srLogFile.ReadLine()
+                    strLine = srLogFile.ReadLine()
                     ' Split replaces the array declared above. A line with fewer than three fields
                     ' fails on the index.
-                    strT0toT3 = s.Split(";"c)
+                    strT0toT3 = strLine.Split(";"c)
                     ' A non-numeric index throws here. The catch below then hides and clears the
                     ' log, but markers already set by earlier lines stay.
                     markPoint(Convert.ToInt64(strT0toT3(1)), Convert.ToInt64(strT0toT3(2)), strT0toT3(0))
